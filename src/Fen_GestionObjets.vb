@@ -283,6 +283,12 @@ Public Class Fen_GestionObjets
             ed.WriteMessage("Exception: " + ex.ToString())
         End Try
     End Sub
+    ' Fermer cache la palette ; GESTIONOBJETS la montre de nouveau.
+    Private Sub Button_Annuler_Click(sender As Object, e As EventArgs) Handles Button_Annuler.Click
+        ObjPalette.Visible = False
+        G_Palette_OBJ_Ouverte = False
+    End Sub
+
     ''' <summary>
     ''' Scroll fires only when the user drags the slider, not when the +/- buttons set Value, so the
     ''' title is refreshed each time the tooltip opens.

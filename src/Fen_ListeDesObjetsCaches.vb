@@ -504,10 +504,11 @@ Public Class Fen_ListeDesObjetsCaches
             Button_Fermer_A_Click(Nothing, Nothing)
         End If
         G_Fen_Generale_Ouverte = False
-        ' Each AddHandler in Load is removed here so document events no longer reach a closed
-        ' window.
+        ' Each AddHandler in Load is removed here so document and system variable events no longer
+        ' reach a closed window.
         RemoveHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentActivated, AddressOf DocumentManager_DocumentActived
         RemoveHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentToBeDeactivated, AddressOf DocumentManager_DocumentToBeDeactivated
+        RemoveHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.SystemVariableChanged, AddressOf ChangeVariableSysteme
     End Sub
 
     '------------------------------------------------------------------------------------
@@ -516,6 +517,7 @@ Public Class Fen_ListeDesObjetsCaches
         G_VientDe = ""
         AddHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentActivated, AddressOf DocumentManager_DocumentActived
         AddHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentToBeDeactivated, AddressOf DocumentManager_DocumentToBeDeactivated
+        AddHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.SystemVariableChanged, AddressOf ChangeVariableSysteme
     End Sub
 
     '------------------------------------------------------------------------------------
