@@ -84,6 +84,7 @@ Partial Class Fen_GestionObjets
         '
         Me.Col_Selection.HeaderText = "Sélec."
         Me.Col_Selection.Name = "Col_Selection"
+        Me.Col_Selection.ReadOnly = True
         Me.Col_Selection.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
         Me.Col_Selection.Width = 50
         '
@@ -270,7 +271,6 @@ Partial Class Fen_GestionObjets
         Me.Controls.Add(Me.Button_Annuler)
         Me.Controls.Add(Me.Button_OK)
         Me.Controls.Add(Me.DataGridView_Liste)
-        Me.MaximumSize = New System.Drawing.Size(462, 290)
         Me.MinimumSize = New System.Drawing.Size(462, 290)
         Me.Name = "Fen_GestionObjets"
         Me.Size = New System.Drawing.Size(462, 290)

@@ -34,10 +34,13 @@ Public Module Aide
         Return message
     End Function
 
-    ''' <summary>Un clic sur une cellule de la grille.</summary>
+    ''' <summary>Un clic de la souris au milieu d'une cellule de la grille.</summary>
     Public Sub Cliquer(grille As DataGridView, ligne As Integer, colonne As String)
-        grille.CurrentCell = grille.Rows(ligne).Cells(colonne)
-        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grille, {New DataGridViewCellEventArgs(grille.CurrentCell.ColumnIndex, ligne)})
+        Dim cadre = grille.GetCellDisplayRectangle(grille.Columns(colonne).Index, ligne, False)
+        Dim souris As New MouseEventArgs(MouseButtons.Left, 1, cadre.X + cadre.Width \ 2, cadre.Y + cadre.Height \ 2, 0)
+        For Each etape In {"OnMouseDown", "OnMouseUp", "OnClick", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(etape, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grille, {souris})
+        Next
     End Sub
 
     Public Function Entite(handle As String) As Entity

@@ -23,6 +23,7 @@ Public Class PaletteTests
         Assert.True(ObjPalette.Visible)
         Assert.True(G_Palette_OBJ_Ouverte)
         Assert.Equal("Gestion des objets", ObjPalette.Text)
+        Assert.All(palette.Controls.OfType(Of Button), Sub(b) Assert.True(palette.ClientRectangle.Contains(b.Bounds), b.Text))
         palette.Button_Annuler.PerformClick()
         Assert.False(ObjPalette.Visible)
         Assert.False(G_Palette_OBJ_Ouverte)
