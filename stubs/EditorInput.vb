@@ -40,12 +40,15 @@ Namespace Autodesk.AutoCAD.EditorInput
 
         Public Property CurrentUserCoordinateSystem As Matrix3d = Matrix3d.Identity
 
+        ''' <summary>The drawing area's width over its height, which every view keeps.</summary>
+        Private Const ScreenRatio As Double = 2
+
         ''' <summary>The first view shows the model space extents.</summary>
         Friend Sub New(db As Database)
             Me.db = db
             view.CenterPoint = New Point2d((db.Extmin.X + db.Extmax.X) / 2, (db.Extmin.Y + db.Extmax.Y) / 2)
-            view.Width = Math.Max(db.Extmax.X - db.Extmin.X, 1)
-            view.Height = Math.Max(db.Extmax.Y - db.Extmin.Y, 1)
+            view.Height = Math.Max(Math.Max(db.Extmax.Y - db.Extmin.Y, (db.Extmax.X - db.Extmin.X) / ScreenRatio), 1)
+            view.Width = view.Height * ScreenRatio
         End Sub
 
         ''' <summary>The entities of every space whose DXF values match each of the filter's.</summary>
@@ -58,8 +61,10 @@ Namespace Autodesk.AutoCAD.EditorInput
             Return view.Copy()
         End Function
 
+        ''' <summary>The view's height is shown; its width follows the drawing area's ratio.</summary>
         Public Sub SetCurrentView(value As ViewTableRecord)
             view = value.Copy()
+            view.Width = view.Height * ScreenRatio
         End Sub
 
         Public Sub Regen()

@@ -37,18 +37,18 @@ Public Class FenetreTests
 
     <Fact>
     Public Sub VoirMontreZoomeEtSurligneCacherRecache()
-        Cliquer(Grille, 0, "Col_Voir")
-        Assert.True(Entite("1B").Visible)
-        Assert.True(Entite("1B").Highlighted)
-        Assert.True(Grille.Rows(0).Cells("Col_FlagVoir").Value)
-        Assert.Equal(Color.Red, Grille.Rows(0).DefaultCellStyle.ForeColor)
-        ' Facteur 50 : la vue fait deux fois l'objet (20 x 10), au rapport de la vue (2).
-        Assert.Equal({20.0, 15.0, 40.0, 20.0}, {Vue.CenterPoint.X, Vue.CenterPoint.Y, Vue.Width, Vue.Height})
+        Cliquer(Grille, 1, "Col_Voir")
+        Assert.True(Entite("1C").Visible)
+        Assert.True(Entite("1C").Highlighted)
+        Assert.True(Grille.Rows(1).Cells("Col_FlagVoir").Value)
+        Assert.Equal(Color.Red, Grille.Rows(1).DefaultCellStyle.ForeColor)
+        ' Facteur 50 : la vue fait deux fois le cercle (10 x 10), au rapport de la vue (2).
+        Assert.Equal({50.0, 25.0, 40.0, 20.0}, {Vue.CenterPoint.X, Vue.CenterPoint.Y, Vue.Width, Vue.Height})
 
-        Cliquer(Grille, 0, "Col_PasVoir")
-        Assert.False(Entite("1B").Visible)
-        Assert.False(Grille.Rows(0).Cells("Col_FlagVoir").Value)
-        Assert.Equal(Color.Black, Grille.Rows(0).DefaultCellStyle.ForeColor)
+        Cliquer(Grille, 1, "Col_PasVoir")
+        Assert.False(Entite("1C").Visible)
+        Assert.False(Grille.Rows(1).Cells("Col_FlagVoir").Value)
+        Assert.Equal(Color.Black, Grille.Rows(1).DefaultCellStyle.ForeColor)
     End Sub
 
     <Fact>

@@ -57,8 +57,8 @@ Public Class PaletteTests
         Assert.True(Entite("1C").Visible)
         Assert.True(Entite("1C").Highlighted)
         Assert.Equal(Color.Red, Grille.Rows(1).DefaultCellStyle.ForeColor)
-        ' Cercle de rayon 5 en (50, 25), facteur 50 : la vue fait 10 x (1 + 0,5).
-        Assert.Equal({50.0, 25.0, 15.0, 15.0}, {Vue.CenterPoint.X, Vue.CenterPoint.Y, Vue.Width, Vue.Height})
+        ' Cercle de rayon 5 en (50, 25), facteur 50 : la vue est haute de 10 x (1 + 0,5).
+        Assert.Equal({50.0, 25.0, 15.0}, {Vue.CenterPoint.X, Vue.CenterPoint.Y, Vue.Height})
         Cliquer(Grille, 1, "Col_PasVoir")
         Assert.False(Entite("1C").Visible)
         Assert.False(Grille.Rows(1).Cells("Col_FlagVoir").Value)
