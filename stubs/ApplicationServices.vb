@@ -24,7 +24,7 @@ Namespace Autodesk.AutoCAD.ApplicationServices.Core
         Friend Shared Sub SetCurrentLayout(layoutName As String)
             Dim db = DocumentManager.MdiActiveDocument.Database
             If Not db.Spaces.ContainsKey(layoutName) Then Throw New ArgumentException("Unknown layout " & layoutName)
-            db.CurrentLayout = db.Spaces.Keys.First(Function(k) k.Equals(layoutName, StringComparison.OrdinalIgnoreCase))
+            db.CurrentLayout = layoutName
             RaiseEvent SystemVariableChanged(Nothing, New SystemVariableChangedEventArgs("CTAB"))
             RaiseEvent SystemVariableChanged(Nothing, New SystemVariableChangedEventArgs("CLAYOUT"))
         End Sub
