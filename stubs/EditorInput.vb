@@ -46,8 +46,9 @@ Namespace Autodesk.AutoCAD.EditorInput
         ''' <summary>The first view shows the model space extents.</summary>
         Friend Sub New(db As Database)
             Me.db = db
-            view.CenterPoint = New Point2d((db.Extmin.X + db.Extmax.X) / 2, (db.Extmin.Y + db.Extmax.Y) / 2)
-            view.Height = Math.Max(Math.Max(db.Extmax.Y - db.Extmin.Y, (db.Extmax.X - db.Extmin.X) / ScreenRatio), 1)
+            Dim min = db.Extmin, max = db.Extmax
+            view.CenterPoint = New Point2d((min.X + max.X) / 2, (min.Y + max.Y) / 2)
+            view.Height = Math.Max(Math.Max(max.Y - min.Y, (max.X - min.X) / ScreenRatio), 1)
             view.Width = view.Height * ScreenRatio
         End Sub
 
