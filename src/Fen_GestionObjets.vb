@@ -100,38 +100,38 @@ Public Class Fen_GestionObjets
                 Dim hand As Handle = New Handle(longHandle)
                 'conversion de l'hanle number en objectID
                 Dim ObjID As ObjectId = db.GetObjectId(False, hand, 0)
-                Dim trans As Transaction = acDoc.TransactionManager.StartTransaction()
-                Application.DocumentManager.MdiActiveDocument.Editor.Regen()
-                ' Opened ForWrite because Visible is changed.
-                Dim Obj As Entity = trans.GetObject(ObjID, OpenMode.ForWrite)
-                If DeplacementSurCAD = True Then
-                    ' The FlagVoir check and red text mark rows made visible from this panel.
-                    DataGridView_Liste.CurrentRow.Cells("Col_FlagVoir").Value = True
-                    DataGridView_Liste.CurrentRow.DefaultCellStyle.ForeColor = Color.Red
-                    Obj.Visible = True
-                Else
-                    DataGridView_Liste.CurrentRow.Cells("Col_FlagVoir").Value = False
-                    DataGridView_Liste.CurrentRow.DefaultCellStyle.ForeColor = Color.Black
-                    Obj.Visible = False
-                End If
-                ext = Obj.GeometricExtents
-                ' GeometricExtents are in WCS; the inverse of the UCS matrix brings them into the
-                ' current UCS before the view is built.
-                ext.TransformBy(ed.CurrentUserCoordinateSystem.Inverse)
-                Dim acView As New ViewTableRecord(), ptCenter As New Point2d(), ptMin As New Point2d(), ptMax As New Point2d()
-                ptMin = New Point2d(ext.MinPoint.X, ext.MinPoint.Y)
-                ptMax = New Point2d(ext.MaxPoint.X, ext.MaxPoint.Y)
-                ptCenter = ptMin + ((ptMax - ptMin) / 2.0)
-                acView.CenterPoint = ptCenter
-                ' With f = Value / 100 this is (maxY - minY) * (1 + f): an object 20 units tall at
-                ' slider 50 gets a view 30 units tall. The slider range 1 to 100 gives 1.01 to 2
-                ' times the object size.
-                acView.Height = ptMax.Y + (ptMax.Y * (TrackBar_FacteurDuZoom.Value / 100)) - (ptMin.Y + (ptMin.Y * (TrackBar_FacteurDuZoom.Value / 100)))
-                acView.Width = ptMax.X + (ptMax.X * (TrackBar_FacteurDuZoom.Value / 100)) - (ptMin.X + (ptMin.X * (TrackBar_FacteurDuZoom.Value / 100)))
-                ed.SetCurrentView(acView)
-                trans.Commit()
-                trans.Dispose()
-                Obj.Highlight()
+                Using trans As Transaction = acDoc.TransactionManager.StartTransaction()
+                    Application.DocumentManager.MdiActiveDocument.Editor.Regen()
+                    ' Opened ForWrite because Visible is changed.
+                    Dim Obj As Entity = trans.GetObject(ObjID, OpenMode.ForWrite)
+                    If DeplacementSurCAD = True Then
+                        ' The FlagVoir check and red text mark rows made visible from this panel.
+                        DataGridView_Liste.CurrentRow.Cells("Col_FlagVoir").Value = True
+                        DataGridView_Liste.CurrentRow.DefaultCellStyle.ForeColor = Color.Red
+                        Obj.Visible = True
+                    Else
+                        DataGridView_Liste.CurrentRow.Cells("Col_FlagVoir").Value = False
+                        DataGridView_Liste.CurrentRow.DefaultCellStyle.ForeColor = Color.Black
+                        Obj.Visible = False
+                    End If
+                    ext = Obj.GeometricExtents
+                    ' GeometricExtents are in WCS; the inverse of the UCS matrix brings them into the
+                    ' current UCS before the view is built.
+                    ext.TransformBy(ed.CurrentUserCoordinateSystem.Inverse)
+                    Dim acView As New ViewTableRecord(), ptCenter As New Point2d(), ptMin As New Point2d(), ptMax As New Point2d()
+                    ptMin = New Point2d(ext.MinPoint.X, ext.MinPoint.Y)
+                    ptMax = New Point2d(ext.MaxPoint.X, ext.MaxPoint.Y)
+                    ptCenter = ptMin + ((ptMax - ptMin) / 2.0)
+                    acView.CenterPoint = ptCenter
+                    ' With f = Value / 100 this is (maxY - minY) * (1 + f): an object 20 units tall at
+                    ' slider 50 gets a view 30 units tall. The slider range 1 to 100 gives 1.01 to 2
+                    ' times the object size.
+                    acView.Height = ptMax.Y + (ptMax.Y * (TrackBar_FacteurDuZoom.Value / 100)) - (ptMin.Y + (ptMin.Y * (TrackBar_FacteurDuZoom.Value / 100)))
+                    acView.Width = ptMax.X + (ptMax.X * (TrackBar_FacteurDuZoom.Value / 100)) - (ptMin.X + (ptMin.X * (TrackBar_FacteurDuZoom.Value / 100)))
+                    ed.SetCurrentView(acView)
+                    Obj.Highlight()
+                    trans.Commit()
+                End Using
                 ed.UpdateScreen()
             Catch ex As System.Exception
                 ' Errors go to the command line, not to a message box.
@@ -273,12 +273,12 @@ Public Class Fen_GestionObjets
             Dim hand As Handle = New Handle(longHandle)
             'conversion de l'hanle number en objectID
             Dim ObjID As ObjectId = db.GetObjectId(False, hand, 0)
-            Dim trans As Transaction = acDoc.TransactionManager.StartTransaction()
-            Application.DocumentManager.MdiActiveDocument.Editor.Regen()
-            Dim Obj As Entity = trans.GetObject(ObjID, OpenMode.ForWrite)
-            Obj.Visible = True
-            trans.Commit()
-            trans.Dispose()
+            Using trans As Transaction = acDoc.TransactionManager.StartTransaction()
+                Application.DocumentManager.MdiActiveDocument.Editor.Regen()
+                Dim Obj As Entity = trans.GetObject(ObjID, OpenMode.ForWrite)
+                Obj.Visible = True
+                trans.Commit()
+            End Using
         Catch ex As System.Exception
             ed.WriteMessage("Exception: " + ex.ToString())
         End Try

@@ -50,7 +50,9 @@ Public Class Fen_ListeDesObjetsCaches
         '
         ' On refait un Zoom
         G_Flag_BoutonZoom = True
-        Button_ZoomPlus_A_Click(Nothing, Nothing)
+        If DataGridView_Liste_A.CurrentCellAddress.X = 0 AndAlso DataGridView_Liste_A.CurrentRow.Cells("Col_FlagVoir").Value = True Then
+            DataGridView_Liste_A_CellClick(Nothing, Nothing)
+        End If
     End Sub
 
     '---------------------------------------------------------------------
@@ -75,12 +77,10 @@ Public Class Fen_ListeDesObjetsCaches
 
         '
         Dim acDoc As Document = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
-        ' A modeless window must lock the document before reading or writing its database.
-        acDoc.LockDocument()
-        '
         Dim acDocEditor As Editor = acDoc.Editor
         '
-        Using acTrans As Transaction = acDoc.TransactionManager.StartTransaction
+        ' A modeless window must lock the document before reading or writing its database.
+        Using acDocLock As DocumentLock = acDoc.LockDocument(), acTrans As Transaction = acDoc.TransactionManager.StartTransaction
             Dim aTypedVal(0) As TypedValue
             ' Only entities whose invisibility flag is set to 1 are selected.
             aTypedVal(0) = New TypedValue(DxfCode.Invisibility, 1)
@@ -125,10 +125,9 @@ Public Class Fen_ListeDesObjetsCaches
     Public Function EspaceObjet(ByVal CodeID As String) As Object
         Dim acDoc As Document = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
         Dim acDocEdit As Editor
-        acDoc.LockDocument()
         acDocEdit = acDoc.Editor
         Dim acDocBase As Database = acDoc.Database
-        Using acTrans As Transaction = acDoc.TransactionManager.StartTransaction
+        Using acDocLock As DocumentLock = acDoc.LockDocument(), acTrans As Transaction = acDoc.TransactionManager.StartTransaction
             Dim LayoutName As String = ""
             Try
                 ' Handles are kept in the grid as hexadecimal text from Handle.ToString and parsed
@@ -139,15 +138,14 @@ Public Class Fen_ListeDesObjetsCaches
                 Dim acID As ObjectId
                 acID = acDocBase.GetObjectId(False, acHandle, 0)
                 '
-                Dim t As Transaction
-                t = acDoc.TransactionManager.StartTransaction()
-                Dim acEnt As Entity = t.GetObject(acID, OpenMode.ForWrite)
-                Dim record As BlockTableRecord = t.GetObject(acEnt.OwnerId, OpenMode.ForRead)
-                Dim layout As Autodesk.AutoCAD.DatabaseServices.Layout = t.GetObject(record.LayoutId, OpenMode.ForRead)
-                LayoutName = layout.LayoutName
-                '
-                t.Commit()
-                t.Dispose()
+                Using t As Transaction = acDoc.TransactionManager.StartTransaction()
+                    Dim acEnt As Entity = t.GetObject(acID, OpenMode.ForRead)
+                    Dim record As BlockTableRecord = t.GetObject(acEnt.OwnerId, OpenMode.ForRead)
+                    Dim layout As Autodesk.AutoCAD.DatabaseServices.Layout = t.GetObject(record.LayoutId, OpenMode.ForRead)
+                    LayoutName = layout.LayoutName
+                    '
+                    t.Commit()
+                End Using
             Catch
                 '
             End Try
@@ -192,7 +190,6 @@ Public Class Fen_ListeDesObjetsCaches
         '
         Dim acDoc As Document = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
         Dim acDocEdit As Editor
-        acDoc.LockDocument()
         acDocEdit = acDoc.Editor
         Dim acDocBase As Database = acDoc.Database
         '
@@ -203,30 +200,29 @@ Public Class Fen_ListeDesObjetsCaches
             Dim acHandle As Handle = New Handle(ConversionVersInteger)
             Dim acID As ObjectId
             acID = acDocBase.GetObjectId(False, acHandle, 0)
-            Dim acTrans As Transaction
-            acTrans = acDoc.TransactionManager.StartTransaction()
-            '
-            Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor.Regen()
-            '
-            Dim acEnt As Entity = acTrans.GetObject(acID, OpenMode.ForWrite)
-            '
-            If Action = "VOIR" Then
-                ' Any action other than "VOIR" hides, so the "PASVOIR" and "CACHER" callers both
-                ' hide.
-                acEnt.Visible = True
-            Else
-                acEnt.Visible = False
-            End If
-            acTrans.Commit()
-            acTrans.Dispose()
-            '
-            If Fermeture = "FERMER" Then
-                ' "FERMER" removes the highlight when the window closes. Otherwise the entity
-                ' stays highlighted so the user can find it.
-                acEnt.Unhighlight()
-            Else
-                acEnt.Highlight()
-            End If
+            Using acDocLock As DocumentLock = acDoc.LockDocument(), acTrans As Transaction = acDoc.TransactionManager.StartTransaction()
+                '
+                Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor.Regen()
+                '
+                Dim acEnt As Entity = acTrans.GetObject(acID, OpenMode.ForWrite)
+                '
+                If Action = "VOIR" Then
+                    ' Any action other than "VOIR" hides, so the "PASVOIR" and "CACHER" callers both
+                    ' hide.
+                    acEnt.Visible = True
+                Else
+                    acEnt.Visible = False
+                End If
+                '
+                If Fermeture = "FERMER" Then
+                    ' "FERMER" removes the highlight when the window closes. Otherwise the entity
+                    ' stays highlighted so the user can find it.
+                    acEnt.Unhighlight()
+                Else
+                    acEnt.Highlight()
+                End If
+                acTrans.Commit()
+            End Using
             acDocEdit.UpdateScreen()
             '
         Catch ex As System.Exception
@@ -322,9 +318,9 @@ Public Class Fen_ListeDesObjetsCaches
                         ' do zoom
                         Action_Zoom(ext.MinPoint, ext.MaxPoint, Nothing, 1 / (TrackBar_FacteurDuZoom_A.Value / 100))
                         '
+                        acEnt.Highlight()
                         acTrans.Commit()
                         acTrans.Dispose()
-                        acEnt.Highlight()
                         acDocEdit.UpdateScreen()
                         G_Flag_BoutonZoom = False
                         '
@@ -348,7 +344,6 @@ Public Class Fen_ListeDesObjetsCaches
         '
         Dim acDoc As Document = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
         Dim acDocEdit As Editor
-        acDoc.LockDocument()
         '
         Dim acDocBase As Database = acDoc.Database
         Dim iVport As Integer = System.Convert.ToInt32(Autodesk.AutoCAD.ApplicationServices.Core.Application.GetSystemVariable("CVPORT"))
@@ -381,7 +376,7 @@ Public Class Fen_ListeDesObjetsCaches
 
         '
         ' create view Port table pointer and start transaction
-        Using acTrans As Transaction = acDocBase.TransactionManager.StartTransaction()
+        Using acDocLock As DocumentLock = acDoc.LockDocument(), acTrans As Transaction = acDocBase.TransactionManager.StartTransaction()
             Using acView As ViewTableRecord = acDoc.Editor.GetCurrentView()
 
                 ' get UCS matrix to scale the exents if changed
@@ -553,11 +548,10 @@ Public Class Fen_ListeDesObjetsCaches
         G_CTAB = CStr(Autodesk.AutoCAD.ApplicationServices.Core.Application.GetSystemVariable("CTAB"))
 
         Dim acDoc As Document = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
-        acDoc.LockDocument()
         '
         Dim acDocEditor As Editor = acDoc.Editor
         '
-        Using acTrans As Transaction = acDoc.TransactionManager.StartTransaction
+        Using acDocLock As DocumentLock = acDoc.LockDocument(), acTrans As Transaction = acDoc.TransactionManager.StartTransaction
             Dim aTypedVal(0) As TypedValue
             aTypedVal(0) = New TypedValue(DxfCode.Invisibility, 1)
             Dim SelFilter As New SelectionFilter(aTypedVal)

@@ -76,16 +76,28 @@ Namespace Autodesk.AutoCAD.ApplicationServices
             End Get
         End Property
 
+        ''' <summary>The locks not yet released; while one is held, the user cannot edit the drawing.</summary>
+        Friend Locks As Integer
+
         Public Function LockDocument() As DocumentLock
-            Return New DocumentLock()
+            Return New DocumentLock(Me)
         End Function
     End Class
 
-    ''' <summary>Only one thread works on the drawing here, so the lock holds nothing.</summary>
+    ''' <summary>Holds its document locked until it is disposed.</summary>
     Public Class DocumentLock
         Implements IDisposable
 
+        Private document As Document
+
+        Friend Sub New(document As Document)
+            Me.document = document
+            document.Locks += 1
+        End Sub
+
         Public Sub Dispose() Implements IDisposable.Dispose
+            If document IsNot Nothing Then document.Locks -= 1
+            document = Nothing
         End Sub
     End Class
 

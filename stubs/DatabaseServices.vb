@@ -1,5 +1,5 @@
-' Stand-in for AutoCAD (the host program): its drawing database, held in memory and read from the
-' ENTITIES section of an ASCII DXF file (LINE and CIRCLE), with only the members the plug-in calls.
+' Stand-in for AutoCAD (the host program): its drawing database, held in memory and read from an
+' ASCII DXF file (LINE and CIRCLE entities, locked layers), with only the members the plug-in calls.
 Imports System.IO
 Imports Autodesk.AutoCAD.Geometry
 Imports Autodesk.AutoCAD.Runtime
@@ -62,6 +62,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
 
         Public Property Handle As Handle
         Public Property OwnerId As ObjectId
+        ''' <summary>How many transactions that have not ended hold it open.</summary>
+        Friend OpenCount As Integer
 
         Public ReadOnly Property ObjectId As ObjectId
             Get
@@ -83,11 +85,14 @@ Namespace Autodesk.AutoCAD.DatabaseServices
 
         Public MustOverride ReadOnly Property GeometricExtents As Extents3d
 
+        ''' <summary>Only an entity that a transaction holds open can be highlighted.</summary>
         Public Sub Highlight()
+            If OpenCount = 0 Then Throw New InvalidOperationException("eNotOpenForRead")
             Highlighted = True
         End Sub
 
         Public Sub Unhighlight()
+            If OpenCount = 0 Then Throw New InvalidOperationException("eNotOpenForRead")
             Highlighted = False
         End Sub
 
@@ -166,24 +171,62 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Function
     End Class
 
+    ''' <summary>Active from its start until it is committed or disposed; the objects it opened close then.</summary>
     Public Class Transaction
         Implements IDisposable
 
+        Private ReadOnly manager As TransactionManager
+        Private ReadOnly opened As New List(Of DBObject)
+        Private ended As Boolean
+
+        Friend Sub New(manager As TransactionManager)
+            Me.manager = manager
+            manager.Active += 1
+        End Sub
+
+        ''' <summary>An entity on a locked layer cannot be opened for write.</summary>
         Public Function GetObject(id As ObjectId, mode As OpenMode) As DBObject
-            Return id.GetObject(mode)
+            Dim target = id.GetObject(mode)
+            If mode = OpenMode.ForWrite AndAlso TypeOf target Is Entity AndAlso manager.Database.LockedLayers.Contains(CType(target, Entity).Layer) Then
+                Throw New InvalidOperationException("eOnLockedLayer")
+            End If
+            target.OpenCount += 1
+            opened.Add(target)
+            Return target
         End Function
 
         ''' <summary>Changes are made on the objects themselves, so there is nothing to write back.</summary>
         Public Sub Commit()
+            Dispose()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            If ended Then Return
+            ended = True
+            manager.Active -= 1
+            For Each target In opened
+                target.OpenCount -= 1
+            Next
         End Sub
     End Class
 
     Public Class TransactionManager
+        Friend ReadOnly Database As Database
+        Friend Active As Integer
+
+        Friend Sub New(database As Database)
+            Me.Database = database
+        End Sub
+
+        ''' <summary>The transactions started and not yet ended; the tests read it.</summary>
+        Public ReadOnly Property NumberOfActiveTransactions As Integer
+            Get
+                Return Active
+            End Get
+        End Property
+
         Public Function StartTransaction() As Transaction
-            Return New Transaction()
+            Return New Transaction(Me)
         End Function
     End Class
 
@@ -193,11 +236,14 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         ''' <summary>One record a space, by its layout's name ("Model" for model space).</summary>
         Friend ReadOnly Spaces As New Dictionary(Of String, BlockTableRecord)
         Friend CurrentLayout As String = "Model"
+        Friend ReadOnly LockedLayers As New HashSet(Of String)
 
-        Public ReadOnly Property TransactionManager As New TransactionManager()
+        Public ReadOnly Property TransactionManager As TransactionManager
 
-        ''' <summary>Reads the LINE and CIRCLE entities of an ASCII DXF file; the others are skipped.</summary>
+        ''' <summary>Reads the LINE and CIRCLE entities of an ASCII DXF file and its locked layers (flag 4
+        ''' of a LAYER); the rest is skipped.</summary>
         Friend Sub New(fileName As String)
+            TransactionManager = New TransactionManager(Me)
             SpaceRecord("Model")
             Dim lines = File.ReadAllLines(fileName)
             Dim section = "", type = "", groups As New Dictionary(Of Integer, String)
@@ -205,6 +251,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Dim code = CInt(lines(i).Trim()), value = lines(i + 1).Trim()
                 If code = 0 Then
                     If section = "ENTITIES" Then AddEntity(type, groups)
+                    If type = "LAYER" AndAlso (Val(If(groups.ContainsKey(70), groups(70), "0")) And 4) = 4 Then LockedLayers.Add(groups(2))
                     If value = "ENDSEC" Then section = ""
                     type = value
                     groups.Clear()

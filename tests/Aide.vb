@@ -48,6 +48,10 @@ Public Module Aide
         Return db.GetObjectId(False, New Handle(Convert.ToInt64(handle, 16)), 0).GetObject(OpenMode.ForRead)
     End Function
 
+    Public Function TransactionsOuvertes() As Integer
+        Return Core.Application.DocumentManager.MdiActiveDocument.TransactionManager.NumberOfActiveTransactions
+    End Function
+
     Public Function Vue() As ViewTableRecord
         Return Core.Application.DocumentManager.MdiActiveDocument.Editor.GetCurrentView()
     End Function

@@ -84,6 +84,12 @@ Public Class FenetreTests
         fenetre.Button_ZoomMoins_A.PerformClick()
         Assert.Equal(1, fenetre.TrackBar_FacteurDuZoom_A.Value)
         Assert.Equal("1", fenetre.Label_FacteurZoom_A.Text)
+        ' Le curseur glissé à 25 refait le zoom de la ligne : la vue fait quatre fois le cercle.
+        Cliquer(Grille, 1, "Col_Voir")
+        fenetre.TrackBar_FacteurDuZoom_A.Value = 25
+        GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fenetre.TrackBar_FacteurDuZoom_A, {EventArgs.Empty})
+        Assert.Equal("25", fenetre.Label_FacteurZoom_A.Text)
+        Assert.Equal(40.0, Vue.Height)
     End Sub
 
     <Fact>
@@ -138,6 +144,27 @@ Public Class FenetreTests
         Assert.False(ligne.Highlighted)
         Assert.True(fenetre.IsDisposed)
         Assert.False(G_Fen_Generale_Ouverte)
+    End Sub
+
+    <Fact>
+    Public Sub ChaqueActionRendLeVerrouDuDessin()
+        ' HIDE est refusé tant que le plug-in garde le dessin verrouillé.
+        Host.Execute("HIDE 1A")
+        Cliquer(Grille, 1, "Col_Voir")
+        Host.Execute("HIDE 1A")
+        fenetre.Button_VoirSelection_A.PerformClick()
+        Host.Execute("HIDE 1A")
+        fenetre.Button_Rafraichir_A.PerformClick()
+        Host.Execute("HIDE 1A")
+    End Sub
+
+    <Fact>
+    Public Sub UnObjetSurUnCalqueVerrouilleNeLaissePasDeTransactionOuverte()
+        Host.Execute("OPEN verrou.dxf")
+        Host.Execute("OBJCACHES")
+        CType(G_Dlg_Fen, Fen_ListeDesObjetsCaches).Button_VoirSelection_A.PerformClick()
+        Assert.Equal(0, TransactionsOuvertes())
+        Assert.False(Entite("3A").Visible)
     End Sub
 
     <Fact>

@@ -94,4 +94,15 @@ Public Class PaletteTests
         Assert.False(Entite("1C").Visible)
     End Sub
 
+    <Fact>
+    Public Sub UnObjetSurUnCalqueVerrouilleNeLaissePasDeTransactionOuverte()
+        Host.Execute("OPEN verrou.dxf")
+        palette.Button_ListeDesObjetsInvisibles.PerformClick()
+        Cliquer(Grille, 0, "Col_Voir")
+        Cliquer(Grille, 0, "Col_Selection")
+        palette.Button_OK.PerformClick()
+        Assert.Equal(0, TransactionsOuvertes())
+        Assert.False(Entite("3A").Visible)
+    End Sub
+
 End Class
