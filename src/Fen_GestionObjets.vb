@@ -100,7 +100,8 @@ Public Class Fen_GestionObjets
                 Dim hand As Handle = New Handle(longHandle)
                 'conversion de l'hanle number en objectID
                 Dim ObjID As ObjectId = db.GetObjectId(False, hand, 0)
-                Using trans As Transaction = acDoc.TransactionManager.StartTransaction()
+                ' The palette is modeless, so it locks the document before writing to it.
+                Using acDocLock As DocumentLock = acDoc.LockDocument(), trans As Transaction = acDoc.TransactionManager.StartTransaction()
                     Application.DocumentManager.MdiActiveDocument.Editor.Regen()
                     ' Opened ForWrite because Visible is changed.
                     Dim Obj As Entity = trans.GetObject(ObjID, OpenMode.ForWrite)
@@ -273,7 +274,7 @@ Public Class Fen_GestionObjets
             Dim hand As Handle = New Handle(longHandle)
             'conversion de l'hanle number en objectID
             Dim ObjID As ObjectId = db.GetObjectId(False, hand, 0)
-            Using trans As Transaction = acDoc.TransactionManager.StartTransaction()
+            Using acDocLock As DocumentLock = acDoc.LockDocument(), trans As Transaction = acDoc.TransactionManager.StartTransaction()
                 Application.DocumentManager.MdiActiveDocument.Editor.Regen()
                 Dim Obj As Entity = trans.GetObject(ObjID, OpenMode.ForWrite)
                 Obj.Visible = True

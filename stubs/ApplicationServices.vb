@@ -76,9 +76,6 @@ Namespace Autodesk.AutoCAD.ApplicationServices
             End Get
         End Property
 
-        ''' <summary>The locks not yet released; while one is held, the user cannot edit the drawing.</summary>
-        Friend Locks As Integer
-
         Public Function LockDocument() As DocumentLock
             Return New DocumentLock(Me)
         End Function
@@ -92,11 +89,11 @@ Namespace Autodesk.AutoCAD.ApplicationServices
 
         Friend Sub New(document As Document)
             Me.document = document
-            document.Locks += 1
+            document.Database.Locks += 1
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            If document IsNot Nothing Then document.Locks -= 1
+            If document IsNot Nothing Then document.Database.Locks -= 1
             document = Nothing
         End Sub
     End Class

@@ -184,9 +184,11 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             manager.Active += 1
         End Sub
 
-        ''' <summary>An entity on a locked layer cannot be opened for write.</summary>
+        ''' <summary>A plug-in opens an object for write only while it holds its document locked, and
+        ''' never an entity on a locked layer.</summary>
         Public Function GetObject(id As ObjectId, mode As OpenMode) As DBObject
             Dim target = id.GetObject(mode)
+            If mode = OpenMode.ForWrite AndAlso manager.Database.Locks = 0 Then Throw New InvalidOperationException("eLockViolation")
             If mode = OpenMode.ForWrite AndAlso TypeOf target Is Entity AndAlso manager.Database.LockedLayers.Contains(CType(target, Entity).Layer) Then
                 Throw New InvalidOperationException("eOnLockedLayer")
             End If
@@ -237,6 +239,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Friend ReadOnly Spaces As New Dictionary(Of String, BlockTableRecord)
         Friend CurrentLayout As String = "Model"
         Friend ReadOnly LockedLayers As New HashSet(Of String)
+        ''' <summary>The document locks not yet released; while one is held, the user cannot edit the drawing.</summary>
+        Friend Locks As Integer
 
         Public ReadOnly Property TransactionManager As TransactionManager
 

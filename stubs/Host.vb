@@ -50,7 +50,7 @@ Public Module Host
             Case "OPEN"
                 Application.DocumentManager.Open(argument)
             Case "HIDE"
-                If Application.DocumentManager.MdiActiveDocument.Locks > 0 Then Throw New InvalidOperationException("The drawing is locked")
+                If Application.DocumentManager.MdiActiveDocument.Database.Locks > 0 Then Throw New InvalidOperationException("The drawing is locked")
                 Dim db = Application.DocumentManager.MdiActiveDocument.Database
                 CType(db.GetObjectId(False, New Handle(Convert.ToInt64(argument, 16)), 0).GetObject(OpenMode.ForWrite), Entity).Visible = False
             Case "LIST"
