@@ -77,7 +77,7 @@ Namespace Autodesk.AutoCAD.ApplicationServices
         End Property
 
         Public Function LockDocument() As DocumentLock
-            Return New DocumentLock(Me)
+            Return New DocumentLock(Database)
         End Function
     End Class
 
@@ -85,16 +85,16 @@ Namespace Autodesk.AutoCAD.ApplicationServices
     Public Class DocumentLock
         Implements IDisposable
 
-        Private document As Document
+        Private database As Database
 
-        Friend Sub New(document As Document)
-            Me.document = document
-            document.Database.Locks += 1
+        Friend Sub New(database As Database)
+            Me.database = database
+            database.Locks += 1
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            If document IsNot Nothing Then document.Database.Locks -= 1
-            document = Nothing
+            If database IsNot Nothing Then database.Locks -= 1
+            database = Nothing
         End Sub
     End Class
 

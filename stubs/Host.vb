@@ -50,8 +50,8 @@ Public Module Host
             Case "OPEN"
                 Application.DocumentManager.Open(argument)
             Case "HIDE"
-                If Application.DocumentManager.MdiActiveDocument.Database.Locks > 0 Then Throw New InvalidOperationException("The drawing is locked")
                 Dim db = Application.DocumentManager.MdiActiveDocument.Database
+                If db.Locks > 0 Then Throw New InvalidOperationException("The drawing is locked")
                 CType(db.GetObjectId(False, New Handle(Convert.ToInt64(argument, 16)), 0).GetObject(OpenMode.ForWrite), Entity).Visible = False
             Case "LIST"
                 List()
