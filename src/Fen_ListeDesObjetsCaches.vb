@@ -501,7 +501,7 @@ Public Class Fen_ListeDesObjetsCaches
         G_Fen_Generale_Ouverte = False
         ' Each AddHandler in Load is removed here so document and system variable events no longer
         ' reach a closed window.
-        RemoveHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentActivated, AddressOf DocumentManager_DocumentActived
+        RemoveHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentActivated, AddressOf DocumentManager_DocumentActivated
         RemoveHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentToBeDeactivated, AddressOf DocumentManager_DocumentToBeDeactivated
         RemoveHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.SystemVariableChanged, AddressOf ChangeVariableSysteme
     End Sub
@@ -510,7 +510,7 @@ Public Class Fen_ListeDesObjetsCaches
     Private Sub Fen_ListeDesObjetsCaches_Load(sender As Object, e As EventArgs) Handles Me.Load
         G_Fen_Generale_Ouverte = True
         G_VientDe = ""
-        AddHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentActivated, AddressOf DocumentManager_DocumentActived
+        AddHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentActivated, AddressOf DocumentManager_DocumentActivated
         AddHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentToBeDeactivated, AddressOf DocumentManager_DocumentToBeDeactivated
         AddHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.SystemVariableChanged, AddressOf ChangeVariableSysteme
     End Sub
@@ -526,7 +526,7 @@ Public Class Fen_ListeDesObjetsCaches
     End Sub
 
     '------------------------------------------------------------------------------------
-    Private Sub DocumentManager_DocumentActived(ByVal sender As Object, ByVal e As DocumentCollectionEventArgs)
+    Private Sub DocumentManager_DocumentActivated(ByVal sender As Object, ByVal e As DocumentCollectionEventArgs)
         ' Switching drawings closes the window after settling shown entities, since the handles in
         ' the grid belong to the database they were read from.
         Button_Fermer_A_Click(Nothing, Nothing)
@@ -616,7 +616,7 @@ Public Class Fen_ListeDesObjetsCaches
     End Sub
 
     '-------------------------------------------------------------------------------------------
-    Private Sub Button_CACHERSELECTION_A_Click_1(sender As Object, e As EventArgs) Handles Button_CACHERSELECTION_A.Click
+    Private Sub Button_CACHERSELECTION_A_Click(sender As Object, e As EventArgs) Handles Button_CACHERSELECTION_A.Click
         Cursor.Current = Cursors.WaitCursor
         Dim i As Integer
         ' Like the show-all button, this acts on every row whatever its space, and clears each
