@@ -244,8 +244,8 @@ Public Class Fen_ListeDesObjetsCaches
         ' counter adjusted from the label's own text, not from a recount.
         If TypeOf DataGridView_Liste_A.CurrentCell Is DataGridViewCheckBoxCell Then
             DataGridView_Liste_A.EndEdit()
-            Dim CacheOuVisible As Boolean = DataGridView_Liste_A.CurrentCell.Value
-            If CacheOuVisible Then
+            Dim Coche As Boolean = DataGridView_Liste_A.CurrentCell.Value
+            If Coche Then
                 Label_NbreSelection_A.Text = Val(Label_NbreSelection_A.Text) - 1
                 DataGridView_Liste_A.CurrentCell.Value = False
             Else
@@ -379,10 +379,10 @@ Public Class Fen_ListeDesObjetsCaches
         Using acDocLock As DocumentLock = acDoc.LockDocument(), acTrans As Transaction = acDocBase.TransactionManager.StartTransaction()
             Using acView As ViewTableRecord = acDoc.Editor.GetCurrentView()
 
-                ' get UCS matrix to scale the exents if changed
-                Dim UCS_Matrik As Matrix3d = Autodesk.AutoCAD.Geometry.Matrix3d.PlaneToWorld(acView.ViewDirection)
-                UCS_Matrik = Autodesk.AutoCAD.Geometry.Matrix3d.Displacement(acView.Target - Point3d.Origin) * UCS_Matrik
-                UCS_Matrik = Autodesk.AutoCAD.Geometry.Matrix3d.Rotation(-acView.ViewTwist, acView.ViewDirection, acView.Target) * UCS_Matrik
+                ' the view's display-to-world matrix, inverted below
+                Dim WCS2DCS As Matrix3d = Autodesk.AutoCAD.Geometry.Matrix3d.PlaneToWorld(acView.ViewDirection)
+                WCS2DCS = Autodesk.AutoCAD.Geometry.Matrix3d.Displacement(acView.Target - Point3d.Origin) * WCS2DCS
+                WCS2DCS = Autodesk.AutoCAD.Geometry.Matrix3d.Rotation(-acView.ViewTwist, acView.ViewDirection, acView.Target) * WCS2DCS
 
                 Dim extents As Extents3d
 
@@ -404,13 +404,13 @@ Public Class Fen_ListeDesObjetsCaches
                 dViewRatio = (acView.Width / acView.Height)
 
                 ' get the matrix used to convert from WC to DC and invert it.
-                UCS_Matrik = UCS_Matrik.Inverse
+                WCS2DCS = WCS2DCS.Inverse
                 ' transform extents from WC to DC
-                extents.TransformBy(UCS_Matrik)
+                extents.TransformBy(WCS2DCS)
 
                 Dim viewWidth As Double
                 Dim viewHeight As Double
-                Dim iNewCenter As Point2d
+                Dim newCenter As Point2d
                 '
                 ' if called the zoomAuto
                 If Not pCenter.DistanceTo(Point3d.Origin) = 0 Then
@@ -418,16 +418,16 @@ Public Class Fen_ListeDesObjetsCaches
                     viewHeight = acView.Height
                     ' if no zoom factor.
                     If dFactor = 0 Then
-                        pCenter = pCenter.TransformBy(UCS_Matrik)
+                        pCenter = pCenter.TransformBy(WCS2DCS)
                     End If
                     ' set the new view center 
-                    iNewCenter = New Point2d(pCenter.X, pCenter.Y)
+                    newCenter = New Point2d(pCenter.X, pCenter.Y)
                 Else
                     viewWidth = extents.MaxPoint.X - extents.MinPoint.X
                     viewHeight = extents.MaxPoint.Y - extents.MinPoint.Y
 
                     ' set the new view center 
-                    iNewCenter = New Point2d(((extents.MaxPoint.X + extents.MinPoint.X) * 0.5), ((extents.MaxPoint.Y + extents.MinPoint.Y) * 0.5))
+                    newCenter = New Point2d(((extents.MaxPoint.X + extents.MinPoint.X) * 0.5), ((extents.MaxPoint.Y + extents.MinPoint.Y) * 0.5))
                 End If
 
                 ' The height is widened so the box keeps the current view's proportions. Example:
@@ -443,7 +443,7 @@ Public Class Fen_ListeDesObjetsCaches
                     acView.Width = viewWidth * dFactor
                 End If
 
-                acView.CenterPoint = iNewCenter
+                acView.CenterPoint = newCenter
                 ' Update the current view
                 acDoc.Editor.SetCurrentView(acView)
 
