@@ -78,10 +78,6 @@ Public Class Fen_GestionObjets
                 DeplacementSurCAD = False
             End If
             Dim CodeID As String = ""
-            Dim rowindex As Integer
-            Dim colindex As Integer
-            rowindex = DataGridView_Liste.CurrentCellAddress.X
-            colindex = DataGridView_Liste.CurrentCellAddress.Y
             CodeID = DataGridView_Liste.CurrentRow.Cells("Col_iD").Value
             ' A cell holding Nothing also equals "" here, so rows without a handle stop at this
             ' message.

@@ -124,8 +124,6 @@ Public Class Fen_ListeDesObjetsCaches
     '-------------------------------------------------------------------------------------------
     Public Function EspaceObjet(ByVal CodeID As String) As Object
         Dim acDoc As Document = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
-        Dim acDocEdit As Editor
-        acDocEdit = acDoc.Editor
         Dim acDocBase As Database = acDoc.Database
         Using acDocLock As DocumentLock = acDoc.LockDocument(), acTrans As Transaction = acDoc.TransactionManager.StartTransaction
             Dim LayoutName As String = ""
@@ -269,8 +267,6 @@ Public Class Fen_ListeDesObjetsCaches
             '
             Dim LeID As String
             LeID = ""
-            Dim columnIndex As Integer = Me.DataGridView_Liste_A.CurrentCellAddress.X
-            Dim rowIndex As Integer = Me.DataGridView_Liste_A.CurrentCellAddress.Y
             LeID = DataGridView_Liste_A.CurrentRow.Cells("Col_iD").Value
             ' 
             If LeID = "" Then
@@ -286,7 +282,6 @@ Public Class Fen_ListeDesObjetsCaches
                 '
                 Using acTrans As Transaction = acDoc.TransactionManager.StartTransaction()
                     Try
-                        Dim pP1 As Point3d
                         '
                         Dim ConversionVersInteger As Long = Convert.ToInt64(LeID, 16)
                         '
@@ -343,7 +338,6 @@ Public Class Fen_ListeDesObjetsCaches
     Public Sub Action_Zoom(ByVal pMin As Point3d, ByVal pMax As Point3d, ByVal pCenter As Point3d, ByVal dFactor As Double)
         '
         Dim acDoc As Document = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
-        Dim acDocEdit As Editor
         '
         Dim acDocBase As Database = acDoc.Database
         Dim iVport As Integer = System.Convert.ToInt32(Autodesk.AutoCAD.ApplicationServices.Core.Application.GetSystemVariable("CVPORT"))
@@ -517,10 +511,8 @@ Public Class Fen_ListeDesObjetsCaches
 
     '------------------------------------------------------------------------------------
     Private Sub ChangeVariableSysteme(ByVal senderObj As Object, ByVal sysVarChEvtArgs As Autodesk.AutoCAD.ApplicationServices.SystemVariableChangedEventArgs)
-        Dim value As Object
-        value = Autodesk.AutoCAD.ApplicationServices.Core.Application.GetSystemVariable(sysVarChEvtArgs.Name)
         ' A layout switch rebuilds the list from scratch.
-        If sysVarChEvtArgs.Name.Trim.ToString = "CLAYOUT" Then
+        If sysVarChEvtArgs.Name.Trim = "CLAYOUT" Then
             Button_ListeDesObjetsInvisibles_A_Click(Nothing, Nothing)
         End If
     End Sub
