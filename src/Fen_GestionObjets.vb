@@ -14,7 +14,7 @@ Public Class Fen_GestionObjets
             Dim filterlist As TypedValue() = New TypedValue(0) {}
             ' DXF group code 60 is entity visibility, and 1 means invisible, so only hidden
             ' entities are listed.
-            filterlist(0) = New TypedValue(60, 1)
+            filterlist(0) = New TypedValue(DxfCode.Invisibility, 1)
             Dim filter As SelectionFilter = New SelectionFilter(filterlist)
             Dim objTotal As PromptSelectionResult = ed.SelectAll(filter)
             ' When nothing matches, Value is Nothing, and the grid and both counters stay empty.
